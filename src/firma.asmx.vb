@@ -7,7 +7,7 @@ Imports samcore
 Public Class firma
     Inherits System.Web.Services.WebService
 
-    Dim t_obj_firmas As samcore.IFirmas
+    Dim t_obj_firmas As Global.samcore.IFirmas
 
     ''' <summary>
     ''' Genera en el objeto de negocio la firma a los archivos correspondientes

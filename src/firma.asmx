@@ -1,0 +1,1 @@
+<%@ WebService Language="VB" CodeBehind="firma.asmx.vb" Class="firma.firma" %>
